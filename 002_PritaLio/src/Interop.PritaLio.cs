@@ -129,7 +129,7 @@ namespace PritaLio
 
         public void Dispose()
         {
-            Finalize();
+            typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(this, null);
             GC.SuppressFinalize(this);
         }
     }
@@ -190,6 +190,8 @@ namespace PritaLio
         public virtual extern void FontEncode([In, MarshalAs(UnmanagedType.BStr)] string DataToEncode, [In] int mode, [MarshalAs(UnmanagedType.BStr)] out string ReturnVal);
         [DispId(15)]
         public virtual extern void FontEncodeAdvanced([In, MarshalAs(UnmanagedType.BStr)] string DataToEncode, [In] int ApplyTilde, [In] int mode, [In, MarshalAs(UnmanagedType.BStr)] string Country, [In, MarshalAs(UnmanagedType.BStr)] string ServiceClass, [In, MarshalAs(UnmanagedType.BStr)] string ZipCode, [MarshalAs(UnmanagedType.BStr)] out string ReturnVal);
+        //_IIDAMaxicodeEvents_Event
+        public virtual extern event _IIDAMaxicodeEvents_emptyEventHandler empty;
     }
 
     [ComVisible(false)]

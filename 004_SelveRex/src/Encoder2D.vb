@@ -44,10 +44,10 @@ Public Class Encoder2D
     ''' leaves the preferred format at 0.
     ''' </summary>
     Public Function EncDM_Ascii(ByVal DataToEncode As String) As Object
-        EncDM_Ascii = EncDM(DataToEncode, 1, 3, 0)
+        EncDM_Ascii = EncDM(DataToEncode, 1, 0, 0)
     End Function
     Public Function EncDM_Base256(ByVal DataToEncode As String) As Object
-        EncDM_Base256 = EncDM(DataToEncode, 1, 0, 0)
+        EncDM_Base256 = EncDM(DataToEncode, 1, 3, 0)
     End Function
     Public Function EncDM_C40(ByVal DataToEncode As String) As Object
         EncDM_C40 = EncDM(DataToEncode, 1, 1, 0)
@@ -127,7 +127,7 @@ Public Class Encoder2D
     ''' MaxiCode takes no tilde flag; the shortcuts pass modes 2, 3 and 4.
     ''' </summary>
     Public Function EncMC(ByVal DataToEncode As String, Optional ByVal EncodingMode As Integer = 2) As String
-        Dim CMaxicode As New PritaLio.IDAMaxicode
+        Dim CMaxicode As New PritaLio.ZENTARIXMaxicode
 
         Dim EncodedString As String = ""
         CMaxicode.FontEncode(DataToEncode, EncodingMode, EncodedString)

@@ -842,10 +842,10 @@ Imports System.Drawing
         M10WgtDgt = 3
         M10WgtSum = 0
 
-        ' Weights 3 and 1 alternate from the rightmost character. Example: "1234" gives 22, so
+        ' Weights 3 and 1 alternate from the rightmost digit. Example: "1234" gives 22, so
         ' the check digit is 8.
-        For M10Temp = Len(M10NumberData) To 1 Step -1
-            M10WgtSum = M10WgtSum + (Val(Mid(M10NumberData, M10Temp, 1)) * M10WgtDgt)
+        For M10Temp = Len(M10WorkData) To 1 Step -1
+            M10WgtSum = M10WgtSum + (Val(Mid(M10WorkData, M10Temp, 1)) * M10WgtDgt)
             M10WgtDgt = 4 - M10WgtDgt
         Next
 
