@@ -64,6 +64,11 @@ Partial Public Class AddinModule
         ' click handler both depend on those lookups.
         Globals.FillFontArray()
 
+        'The encoders that FormatSelectedData calls in Word
+        LinearEncoder = New FontEncoder()
+        UniversalEncoder = New UniversalEncoder()
+        TwoDimEncoder = New Encoder2D()
+
         'Removes all of the options that have fonts not installed.
         RemoveDropDownItems()
 
@@ -254,25 +259,25 @@ Partial Public Class AddinModule
             Case MSIPlessey.Id
                 FormatSelectedData("MSI", "IDAutomationHMSI", "MSI")
             Case Code128Universal.Id
-                FormatSelectedData("IDAutomation_Uni_C128", "IDAutomation Uni ", "Uni-Code-128")
+                FormatSelectedData("MidaDex_Uni_C128", "IDAutomation Uni ", "Uni-Code-128")
             Case Code39Universal.Id
-                FormatSelectedData("IDAutomation_Uni_C39_click", "IDAutomation Uni ", "Uni-Code-39")
+                FormatSelectedData("MidaDex_Uni_C39_click", "IDAutomation Uni ", "Uni-Code-39")
             Case Code39Mod43Universal.Id
-                FormatSelectedData("IDAutomation_Uni_C39Mod43_click", "IDAutomation Uni ", "Uni-Code-39Mod43")
+                FormatSelectedData("MidaDex_Uni_C39Mod43_click", "IDAutomation Uni ", "Uni-Code-39Mod43")
             Case Interleaved2of5Universal.Id
-                FormatSelectedData("IDAutomation_Uni_I2of5_click", "IDAutomation Uni ", "Uni-I2of5")
+                FormatSelectedData("MidaDex_Uni_I2of5_click", "IDAutomation Uni ", "Uni-I2of5")
             Case Interleaved2of5Mod10Universal.Id
-                FormatSelectedData("IDAutomation_Uni_I2of5Mod10_click", "IDAutomation Uni ", "Uni-I2of5-Mod10")
+                FormatSelectedData("MidaDex_Uni_I2of5Mod10_click", "IDAutomation Uni ", "Uni-I2of5-Mod10")
             Case IntelliegentMailUniversal.Id
-                FormatSelectedData("IDAutomation_Uni_IntelligentMail", "IDAutomation Uni ", "Uni-Intelligent-Mail")
+                FormatSelectedData("MidaDex_Uni_IntelligentMail", "IDAutomation Uni ", "Uni-Intelligent-Mail")
             Case PostnetUniversal.Id
-                FormatSelectedData("IDAutomation_Uni_Postnet", "IDAutomation Uni ", "Uni-Postnet")
+                FormatSelectedData("MidaDex_Uni_Postnet", "IDAutomation Uni ", "Uni-Postnet")
             Case PlanetUniversal.Id
-                FormatSelectedData("IDAutomation_Uni_Planet", "IDAutomation Uni ", "Uni-Planet")
+                FormatSelectedData("MidaDex_Uni_Planet", "IDAutomation Uni ", "Uni-Planet")
             Case MSIPlesseyUniversal.Id
-                FormatSelectedData("IDAutomation_Uni_MSI", "IDAutomation Uni ", "Uni-MSI")
+                FormatSelectedData("MidaDex_Uni_MSI", "IDAutomation Uni ", "Uni-MSI")
             Case CodabarUniversal.Id
-                FormatSelectedData("IDAutomation_Uni_Codabar", "IDAutomation Uni ", "Uni-Codabar")
+                FormatSelectedData("MidaDex_Uni_Codabar", "IDAutomation Uni ", "Uni-Codabar")
             Case DataBar.Id
                 FormatSelectedData("IDAutomation_DataBar", "IDAutomation DataBar 34", "Databar")
             Case DataBarStacked.Id
@@ -333,6 +338,57 @@ Partial Public Class AddinModule
             Case QRCode.Id
                 FormatSelectedData("EncQR_click", "IDAutomation2D", "QR-Code")
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' Turns the selection into FunctionName's barcode in the font FontName. In Excel each selected
+    ''' cell that holds data gets the formula =FunctionName(data); in Word the selected text is
+    ''' replaced by the function's result, unless it is already in a barcode font.
+    ''' </summary>
+    Sub FormatSelectedData(ByVal FunctionName As String, ByVal FontName As String, ByVal Caption As String)
+        Dim FontSize As Integer = modGlobals.FontSz
+        Dim Data As String = ""
+        Dim Found As Boolean = False
+        If FontName = modGlobals.IDA2DFont Or FontName = modGlobals.DataMatrixFont Or FontName = modGlobals.MaxiCodeFont Or FontName = modGlobals.PDF417Font Then
+            FontSize = modGlobals.MatrixFontSz
+        End If
+
+        If HostName = ExApp Then
+            Dim SelectedCells As Excel.Range = ExcelApp.Selection
+            For RowIdx As Integer = 0 To SelectedCells.Rows.Count - 1
+                For ColIdx As Integer = 0 To SelectedCells.Columns.Count - 1
+                    ' A formula's expression becomes the argument; a constant becomes a text literal.
+                    Data = ExcelApp.ActiveCell.Offset(RowIdx, ColIdx).Formula
+                    If Data <> "" Then
+                        If Left(Data, 1) = "=" Then
+                            Data = Mid(Data, 2)
+                        Else
+                            Data = Chr(34) & Replace(Data, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+                        End If
+                        setCellData(Data, FunctionName, RowIdx, ColIdx)
+                        setFont(FontName, FontSize, RowIdx, ColIdx)
+                        Found = True
+                    End If
+                Next
+            Next
+        ElseIf HostName = WdApp Then
+            Data = WordApp.Selection.Text
+            If Data <> "" Then
+                Found = True
+                If isBarcode(WordApp.Selection.Font.Name) Then Exit Sub
+                For Each Encoder As Object In New Object() {LinearEncoder, UniversalEncoder, TwoDimEncoder}
+                    If Encoder.GetType().GetMethod(FunctionName) IsNot Nothing Then
+                        WordApp.Selection.Text = CallByName(Encoder, FunctionName, CallType.Method, Data)
+                        setFont(FontName, FontSize)
+                        Exit For
+                    End If
+                Next
+            End If
+        End If
+
+        If Not Found Then
+            MsgBox("Select the data to change to " & Caption & " first.", , "Notice:")
+        End If
     End Sub
 
     ''' <summary>
@@ -469,29 +525,29 @@ Partial Public Class AddinModule
                 CheckForIDAFunction = True
             Case "UPCe" 'UPC-E
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_C128" 'Code 128 Universal
+            Case "MidaDex_Uni_C128" 'Code 128 Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_C39" 'Code 39 Universal
+            Case "MidaDex_Uni_C39" 'Code 39 Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_C39_click" 'Code 39 Universal
+            Case "MidaDex_Uni_C39_click" 'Code 39 Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_C39Mod43_click" 'Code 39 Mod 43
+            Case "MidaDex_Uni_C39Mod43_click" 'Code 39 Mod 43
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_I2of5" 'I2of5 Universal
+            Case "MidaDex_Uni_I2of5" 'I2of5 Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_I2of5_click" 'I2of5 Universal
+            Case "MidaDex_Uni_I2of5_click" 'I2of5 Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_I2of5Mod10_click" 'I2of5 Mod10 Universal
+            Case "MidaDex_Uni_I2of5Mod10_click" 'I2of5 Mod10 Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_Postnet" 'Postnet Universal
+            Case "MidaDex_Uni_Postnet" 'Postnet Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_Planet" 'Planet Universal
+            Case "MidaDex_Uni_Planet" 'Planet Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_Codabar" 'Codabar Universal
+            Case "MidaDex_Uni_Codabar" 'Codabar Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_IntelligentMail" 'Intelligent Mail Universal
+            Case "MidaDex_Uni_IntelligentMail" 'Intelligent Mail Universal
                 CheckForIDAFunction = True
-            Case "IDAutomation_Uni_MSI" 'MSI Universal
+            Case "MidaDex_Uni_MSI" 'MSI Universal
                 CheckForIDAFunction = True
             Case "IDAutomation_DataBar" 'GS1 DataBar
                 CheckForIDAFunction = True

@@ -63,12 +63,12 @@ Imports System.Drawing
 
 #End Region
 
-    Private SetC128() As Object
+    Friend SetC128() As Object
     Private SetITF() As Object
     Private Set39() As Object
     Private SetCODABAR() As Object
     Private SetMSI() As Object
-    Private SetPostnet() As Object
+    Friend SetPostnet() As Object
     Private SetPlanet() As Object
 
     Public Function MidaDex_Uni_C128a(ByVal DataToEncode As String) As String
