@@ -45,7 +45,12 @@ Module ExampleHost
             Return If(Args.Length < 2, 0, 2)
         End If
         DropDown.SelectedItemId = Args(1)
-        Addin.GetContainer().Components.OfType(Of AddinExpress.MSO.ADXRibbonButton)().First().PerformClick()
+        Try
+            Addin.GetContainer().Components.OfType(Of AddinExpress.MSO.ADXRibbonButton)().First().PerformClick()
+        Catch Ex As Exception
+            Console.WriteLine("Error: " & Ex.GetBaseException().Message)
+            Return 1
+        End Try
 
         If Excel IsNot Nothing Then
             For Row As Integer = 1 To Math.Max(1, Args.Length - 2)

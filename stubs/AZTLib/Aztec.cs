@@ -15,7 +15,7 @@ namespace AZTLib
 
     public class AztecClass : Aztec
     {
-        // ErrorCorrectionLevel is the least share of error correction words in percent; 0 keeps ZXing's 33.
+        // ErrorCorrectionLevel is the least error correction in percent of the data; 0 keeps ZXing's 33.
         // ZXing has no reader initialization symbol, and Encoder2D always passes 0.
         public virtual void FontEncode(string DataToEncode, int ProcessTilde, int ErrorCorrectionLevel, int ReadIntialization, out string ReturnVal)
         {
