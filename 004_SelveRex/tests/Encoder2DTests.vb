@@ -90,10 +90,18 @@ Public Class Encoder2DTests
         Xunit.Assert.Equal(letter, result.ResultMetadata(ZXing.ResultMetadataType.ERROR_CORRECTION_LEVEL))
     End Sub
 
-    ' Encodation (Data Matrix ASCII against Base 256), Aztec error correction and PDF417
-    ' compaction (Text against Binary) and error level each change the symbol.
+    ' The ASCII item starts in ASCII encodation ("L" is codeword 77), the Base 256 item with the
+    ' Base 256 latch (231).
     <Xunit.Theory>
-    <Xunit.InlineData("EncDM", "1,0,0", "1,3,0")>
+    <Xunit.InlineData("EncDM_Ascii", 77)>
+    <Xunit.InlineData("EncDM_Base256", 231)>
+    Public Sub DataMatrixItemsUseTheirOwnEncodation(fn As String, firstCodeword As Integer)
+        Xunit.Assert.Equal(firstCodeword, CInt(Scan(Encode(fn, "Lot 42"), ZXing.BarcodeFormat.DATA_MATRIX).RawBytes(0)))
+    End Sub
+
+    ' Aztec error correction and PDF417 compaction (Text against Binary) and error level each
+    ' change the symbol.
+    <Xunit.Theory>
     <Xunit.InlineData("EncAztec", "0,0", "0,5")>
     <Xunit.InlineData("IDAutomation_PDF417", "0,0,0,0,1,0", "0,0,0,0,0,0")>
     <Xunit.InlineData("IDAutomation_PDF417", "1,0,0,0,1,0", "6,0,0,0,1,0")>
