@@ -105,7 +105,7 @@ Partial Public Class FontEncoder
             J = InStr(P(I), ")")
             If J = 0 Then Return ""
             AI = Left(P(I), J - 1) : V = Mid(P(I), J + 1)
-            If AI = "01" And Len(V) = 13 Then V = V & DBCheck(V)
+            If AI = "01" And Len(V) = 13 Then V = V & Uni.MODU10(V)
             S = S & AI & V & IIf(I < UBound(P) And InStr(DBFixed, Left(AI, 2)) = 0, "[", "")
         Next
         If S = "" Then Return ""
@@ -226,22 +226,11 @@ Partial Public Class FontEncoder
 
     ' The 13 digits before the check digit; "" when there are none or too many.
     Private Function DBGtin(ByVal Data As String) As String
-        Dim D As String = ""
-        For I As Integer = 1 To Len(Data)
-            If IsNumeric(Mid(Data, I, 1)) Then D = D & Mid(Data, I, 1)
-        Next
+        Dim D As String = Numeric(Data)
         If Len(D) > 14 And Left(D, 2) = "01" Then D = Mid(D, 3)
         If Len(D) = 14 Then D = Left(D, 13)
         If D = "" Or Len(D) > 13 Then Return ""
         Return Right("000000000000" & D, 13)
-    End Function
-
-    Private Function DBCheck(ByVal D As String) As Integer
-        Dim Sum As Integer
-        For I As Integer = 1 To Len(D)
-            Sum = Sum + Mid(D, Len(D) + 1 - I, 1) * IIf(I Mod 2 = 1, 3, 1)
-        Next
-        Return (10 - Sum Mod 10) Mod 10
     End Function
 
     ' Widths of K elements sharing N modules for value V, none wider than MaxW (one of width 1 unless NoNarrow).

@@ -23,23 +23,22 @@ namespace AddinExpress.MSO
         protected ADXRibbonControl(IContainer container) { container.Add(this); }
         public string Caption { get; set; }
         public string Id { get; set; }
+        public ADXRibbons Ribbons { get; set; }
+        public Color ImageTransparentColor { get; set; }
+        public string ScreenTip { get; set; }
+        public string SuperTip { get; set; }
     }
 
     public class ADXRibbonTab : ADXRibbonControl
     {
         public ADXRibbonTab(IContainer container) : base(container) { }
         public string IdMso { get; set; }
-        public ADXRibbons Ribbons { get; set; }
         public List<ADXRibbonControl> Controls { get; } = new List<ADXRibbonControl>();
     }
 
     public class ADXRibbonGroup : ADXRibbonControl
     {
         public ADXRibbonGroup(IContainer container) : base(container) { }
-        public ADXRibbons Ribbons { get; set; }
-        public Color ImageTransparentColor { get; set; }
-        public string ScreenTip { get; set; }
-        public string SuperTip { get; set; }
         public List<ADXRibbonControl> Controls { get; } = new List<ADXRibbonControl>();
     }
 
@@ -48,9 +47,6 @@ namespace AddinExpress.MSO
         public ADXRibbonItem(IContainer container) : base(container) { }
         public int Image { get; set; }
         public ImageList ImageList { get; set; }
-        public Color ImageTransparentColor { get; set; }
-        public string ScreenTip { get; set; }
-        public string SuperTip { get; set; }
         public ADXRibbonItem AsRibbonItem { get { return this; } }
     }
 
@@ -60,10 +56,6 @@ namespace AddinExpress.MSO
         public ADXRibbonDropDown(IContainer container) : base(container) { }
         public int Image { get; set; }
         public ImageList ImageList { get; set; }
-        public Color ImageTransparentColor { get; set; }
-        public ADXRibbons Ribbons { get; set; }
-        public string ScreenTip { get; set; }
-        public string SuperTip { get; set; }
         public string SizeString { get; set; }
         public List<ADXRibbonItem> Items { get; } = new List<ADXRibbonItem>();
         public int SelectedItemIndex { get; set; }
@@ -77,10 +69,6 @@ namespace AddinExpress.MSO
     public class ADXRibbonButton : ADXRibbonControl
     {
         public ADXRibbonButton(IContainer container) : base(container) { }
-        public Color ImageTransparentColor { get; set; }
-        public ADXRibbons Ribbons { get; set; }
-        public string ScreenTip { get; set; }
-        public string SuperTip { get; set; }
         public event ADXRibbonOnAction_EventHandler OnClick;
 
         /// <summary>The host clicks the button: OnClick gets the button as its control.</summary>
