@@ -1150,6 +1150,7 @@ Imports System.Drawing
         ' padding that remains is trimmed below.
         D2E = New String(" ", 90)
         Dim iSize As Long
+        Dim Failed As Boolean
         ' IntPtr.Size is 8 only in a 64-bit process, which has to load the 64-bit library.
         If IntPtr.Size = 8 Then
             iSize = MidaDex_Universal_OneCode64(DataToEncode, D2E, iSize)
@@ -1157,15 +1158,16 @@ Imports System.Drawing
             iSize = MidaDex_Universal_OneCode(DataToEncode, D2E, iSize)
         End If
         S2Out = RTrim(D2E)
-        ' J = 2 is the mark that TheError sets after a failed call.
-        If J = 2 Then
+        ' Failed is the mark that TheError sets after a call of this function failed.
+        If Failed Then
             S2Out = "ERROR"
         End If
         MidaDex_Uni_IntelligentMail = S2Out
         GoTo ExitFunction
 TheError:
         ' The notice appears only while J is not 2, and setting J to 2 suppresses it on later
-        ' failures.
+        ' failures. Failed makes this call return "ERROR".
+        Failed = True
         If J <> 2 Then MsgBox("The MidaDexNativeFontEncoder.dll file does not appear to be installed. To create USPS Intelligent Mail symbols, the Native Font Encoder DLL file MidaDexNativeFontEncoder.dll must be installed in the Windows System directory. This file may be downloaded from www.fontencoder.example/fonts/tools/windows_dll/ " & Chr(13) & Err.Description, , "Notice:") : J = 2
         Resume Next
 ExitFunction:
