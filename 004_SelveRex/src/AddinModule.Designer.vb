@@ -295,7 +295,7 @@ Partial Class AddinModule
         'IntelligentMail
         '
         Me.IntelligentMail.Caption = "Intelligent Mail"
-        Me.IntelligentMail.Id = "Intelligent Mail"
+        Me.IntelligentMail.Id = "IntelligentMail"
         Me.IntelligentMail.Image = 14
         Me.IntelligentMail.ImageList = Me.LinearBarcodeIMGs
         Me.IntelligentMail.ImageTransparentColor = System.Drawing.Color.Transparent

@@ -334,7 +334,13 @@ Partial Public Class AddinModule
             Case MaxicodeM4.Id
                 FormatSelectedData("EncMC_Mode4", "IDAutomation Maxicode", "MaxiCode:Mode-4")
             Case PDF417.Id
-                FormatSelectedData("IDAutomation_PDF417_click", "IDAutomationPDF417n3", "PDF417")
+                ' IDAutomationPDF417n3 is preferred when present. Otherwise IDAutomation2D is used,
+                ' which RemoveDropDownItems guaranteed exists for this item to be shown.
+                If Globals.IsIDAFontInstalled("IDAutomationPDF417n3") <> "" Then
+                    FormatSelectedData("IDAutomation_PDF417_click", "IDAutomationPDF417n3", "PDF417")
+                Else
+                    FormatSelectedData("IDAutomation_PDF417_click", "IDAutomation2D", "PDF417")
+                End If
             Case QRCode.Id
                 FormatSelectedData("EncQR_click", "IDAutomation2D", "QR-Code")
         End Select

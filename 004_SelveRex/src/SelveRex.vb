@@ -169,10 +169,10 @@ Imports System.Drawing
 
     Public Function MidaDex_Uni_UCC128(ByVal TextToEncode As String) As String
 
-        CurrentCharNum = AscW(Mid(TextToEncode, 1, 1))
         ' A leading FNC1 (202) or AI marker (212-218) already starts the GS1 data; otherwise
-        ' FNC1 is added in front. Tilde processing is always on here, and an empty string
-        ' raises an error at AscW.
+        ' FNC1 is added in front. The test reads the tilde-processed text, where a leading
+        ' "(01)" is already the marker ChrW(212). An empty string raises an error at AscW.
+        CurrentCharNum = AscW(Mid(MidaDex_Uni_ProcessTilde(TextToEncode), 1, 1))
         If CurrentCharNum = 202 Or (CurrentCharNum > 211 And CurrentCharNum < 219) Then
         Else
             TextToEncode = ChrW(202) + TextToEncode
@@ -206,10 +206,11 @@ Imports System.Drawing
         ' An empty string raises an error here because AscW receives an empty string.
         CurrentCharNum = AscW(Mid(DataToFormat, 1, 1))
         ' Later tests override earlier ones, so the order sets priority: a leading FNC1 or AI
-        ' marker, or four leading digits, win over the A/B choice.
+        ' marker, or four leading digits, win over the A/B choice. A function code such as
+        ' FNC3 (196) or any other character above 126 starts in B.
         If CurrentCharNum < 32 Then C128Start = "EDB"
         If CurrentCharNum > 31 And CurrentCharNum < 127 Then C128Start = "EBD"
-        If CurrentCharNum = 197 Then C128Start = "EBD"
+        If CurrentCharNum > 126 Then C128Start = "EBD"
         If StringLength > 3 And IsNumeric(Mid(DataToFormat, 1, 4)) Then C128Start = "EBJ"
         If CurrentCharNum = 202 Then C128Start = "EBJ"
         If CurrentCharNum > 211 Then C128Start = "EBJ"
@@ -288,7 +289,7 @@ Imports System.Drawing
 
                 ' Together with Next, this consumes two digits per pass.
                 I = I + 1
-            ElseIf I <= StringLength And (AscW(Mid(DataToFormat, I, 1)) < 31 Or (CurrentEncoding = "A" And (AscW(Mid(DataToFormat, I, 1)) > 32 And AscW(Mid(DataToFormat, I, 1)) < 96))) Then
+            ElseIf I <= StringLength And (AscW(Mid(DataToFormat, I, 1)) < 32 Or (CurrentEncoding = "A" And (AscW(Mid(DataToFormat, I, 1)) > 32 And AscW(Mid(DataToFormat, I, 1)) < 96))) Then
                 If CurrentEncoding <> "A" Then myString = myString & ChrW(201)
                 CurrentEncoding = "A"
 
@@ -772,6 +773,7 @@ Imports System.Drawing
             ' The Mod 43 value indexes the same table. Example: "AB" sums to 10 + 11 = 21,
             ' which is the entry for "L".
             CheckDigitValue = WeightedTotal Mod 43
+            CurrentValue = CheckDigitValue
             nwPattern = Set39(CheckDigitValue)
             If N_Dimension = 3 And Not CurrentValue = "99" Then
                 For J = 1 To 10 Step 2
@@ -1004,6 +1006,8 @@ Imports System.Drawing
             If I < StringLength - 2 And Mid(StringToProcess, I, 2) = "~m" And IsNumeric(Mid(StringToProcess, I + 2, 2)) Then
 
                 WeightValue = Val(Mid(StringToProcess, I + 2, 2))
+                TempChecksum = ""
+                TempChecksumPos = 0
                 For J = I To 1 Step -1
                     If IsNumeric(Mid(TempChecksumData, J, 1)) Then
                         TempChecksum = TempChecksum + Mid(TempChecksumData, J, 1)

@@ -172,7 +172,7 @@ Public Class modGlobals
     End Function
     ''' <summary>
     ''' Derives the demo font name from a full font name. It inserts an S, or appends " DEMO" when
-    ''' the name contains DatabarCaption.
+    ''' the name contains DatabarCaption in any case, as "DataBar" does.
     ''' </summary>
     Function getDemoFontName(ByVal FontName As String) As String
         Dim x As Integer
@@ -186,7 +186,7 @@ Public Class modGlobals
             'uni demo: insert S after the 13th character
             getDemoFontName = Mid(FontName, 1, 13) & "S" & Mid(FontName, 14)
         Else
-            x = InStr(FontName, DatabarCaption)
+            x = InStr(FontName, DatabarCaption, CompareMethod.Text)
             If x > 0 Then
                 'No id version
                 getDemoFontName = FontName & " DEMO"
@@ -227,6 +227,7 @@ Public Class modGlobals
                 i = i + 1
             End If
         Next
+        instFnt.Dispose()
     End Sub
     ''' <summary>
     ''' Counts installed font families whose name starts with "IDA". FillFontArray sizes its array
@@ -249,6 +250,7 @@ Public Class modGlobals
                 NumberOfIDAFonts = NumberOfIDAFonts + 1
             End If
         Next
+        instFnt.Dispose()
     End Sub
 
 End Class

@@ -34,6 +34,8 @@ Public Class AddinModuleTests
         Dim Items = DropDown(New SelveRex.AddinModule()).Items
         Assert.Equal(44, Items.Count)
         Assert.Equal("Code128", DropDown(New SelveRex.AddinModule()).SelectedItemId)
+        ' A ribbon control's id is a name: a letter or "_", then letters, digits or "_".
+        Assert.All(Items, Sub(Item) Assert.Matches("^[A-Za-z_]\w*$", Item.Id))
         Dim Key As String = "/etc/mono/registry/ClassesRoot/IDAuto.Aztec"
         IO.Directory.Move(Key, Key & ".off")
         Try
@@ -83,6 +85,24 @@ Public Class AddinModuleTests
         Dim Encoded As String = App.Selection.Text
         Click(Addin, "Code128")
         Assert.Equal(Encoded, App.Selection.Text)
+    End Sub
+
+    <Fact>
+    Public Sub PDF417TakesIDAutomation2DWhenItsOwnFontIsMissing()
+        Dim App As Excel.Application = LoadedExcel()
+        App.Range("A1").Value = "abc"
+        App.Range("A1").Select()
+        Dim Addin As SelveRex.AddinModule = Connect(App, "Excel")
+        Dim Fonts As SelveRex.modGlobals = GetType(SelveRex.AddinModule).GetField("Globals", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Addin)
+        Fonts.InstalledIDAFonts = {"IDAutomation2D"}
+        Fonts.NumberOfIDAFonts = 1
+        Click(Addin, "PDF417")
+        Assert.Equal("IDAutomation2D", App.Range("A1").Font.Name)
+    End Sub
+
+    <Fact>
+    Public Sub DataBarDemoFontNameEndsInDEMO()
+        Assert.Equal("IDAutomation DataBar 34 DEMO", New SelveRex.modGlobals().getDemoFontName("IDAutomation DataBar 34"))
     End Sub
 
     <Fact>
