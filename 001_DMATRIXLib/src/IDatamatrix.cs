@@ -1,6 +1,5 @@
 namespace DMATRIXLib
 {
-    using _Missing = System.Reflection.Missing;
     using System;
     using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
@@ -9,10 +8,10 @@ namespace DMATRIXLib
     using stdole;
 
     /// <summary>
-    /// 0x1040 is FDispatchable (0x1000) plus FDual (0x40), so callers can reach the interface
-    /// through IDispatch or the vtable.
+    /// FDual with FDispatchable, so callers can reach the interface through IDispatch or the
+    /// vtable.
     /// </summary>
-    [ComImport, Guid("0095E47B-F5C5-11DC-AD10-0050C2490048"), TypeLibType((short) 0x1040)]
+    [ComImport, Guid("0095E47B-F5C5-11DC-AD10-0050C2490048"), TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface IDatamatrix
     {
         /// <summary>

@@ -1,6 +1,5 @@
 namespace DMATRIXLib
 {
-    using _Missing = System.Reflection.Missing;
 
     /// <summary>
     /// Values run from 0 to 3 in declaration order.

@@ -18,12 +18,12 @@ namespace DMATRIXLib
         private void Init()
         {
             IConnectionPoint pCP = null;
-            Guid gUID = new Guid(new byte[] { 
+            Guid riid = new Guid(new byte[] { 
                 0x7b, 0xe4, 0x95, 0, 0xc5, 0xf5, 220, 0x11, 0xad, 0x12, 0, 80, 0xc2, 0x49, 0, 0x48
              });
             // This call throws if the container has no connection point for this interface ID.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref gUID, out pCP);
-            this.m_ConnectionPoint = (IConnectionPoint)pCP;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out pCP);
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -1,6 +1,5 @@
 namespace DMATRIXLib
 {
-    using _Missing = System.Reflection.Missing;
 
     /// <summary>
     /// Values are implicit: squares are 0 to 23, rectangles 24 to 29, and Auto is 30.

@@ -44,9 +44,9 @@ namespace PritaLio
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pCP = null;
             // This must be the IID of the component's outgoing event interface.
             // FindConnectionPoint fails for any interface the container does not source.
-            Guid g = new Guid(new byte[] { 0xde, 0x78, 0x95, 0xad, 0x85, 0x3a, 0x6b, 0x43, 0x9b, 0x7f, 0xfc, 0x27, 0x41, 0x97, 0x38, 0x86 });
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pCP;
+            Guid riid = new Guid(new byte[] { 0xde, 0x78, 0x95, 0xad, 0x85, 0x3a, 0x6b, 0x43, 0x9b, 0x7f, 0xfc, 0x27, 0x41, 0x97, 0x38, 0x86 });
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out pCP);
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -66,11 +66,9 @@ namespace PritaLio
                 // Each handler gets its own sink and its own cookie, so each can be unadvised on
                 // its own.
                 _IIDAMaxicodeEvents_SinkHelper sinkHelper = new _IIDAMaxicodeEvents_SinkHelper();
-                int num = 0;
                 // If Advise throws, the sink is never stored in the list and the lock is still
                 // released by finally. A later remove for this handler then finds nothing.
-                this.m_ConnectionPoint.Advise(sinkHelper, out num);
-                sinkHelper.m_dwCookie = num;
+                this.m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
                 sinkHelper.m_emptyDelegate = eventHandler;
                 this.m_aEventSinkHelpers.Add(sinkHelper);
             }

@@ -17,7 +17,7 @@ namespace PritaLio
     /// The event interface that _IIDAMaxicodeEvents_EventProvider serves for _IIDAMaxicodeEvents.
     /// </summary>
     [ComEventInterface(typeof(_IIDAMaxicodeEvents), typeof(_IIDAMaxicodeEvents_EventProvider))]
-    [TypeLibType((short)0x10)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public interface _IIDAMaxicodeEvents_Event
     {

@@ -21,7 +21,7 @@ namespace AZTLib
     /// <summary>
     /// The event interface that _IBarCodeEvents_EventProvider serves for the source interface.
     /// </summary>
-    [ComEventInterface(typeof(_IBarCodeEvents), typeof(_IBarCodeEvents_EventProvider)), TypeLibType((short) 0x10), ComVisible(false)]
+    [ComEventInterface(typeof(_IBarCodeEvents), typeof(_IBarCodeEvents_EventProvider)), TypeLibType(TypeLibTypeFlags.FHidden), ComVisible(false)]
     public interface _IBarCodeEvents_Event
     {
     }

@@ -12,15 +12,15 @@ namespace AZTLib {
         private void Init() {
             IConnectionPoint point;
             // Interface id of the event interface, written as raw bytes in Guid byte order.
-            Guid ASSEMBLY_GUID = new Guid(new byte[] { 
+            Guid riid = new Guid(new byte[] { 
                  48, 91, 161, 235, 180, 128, 220, 17, 179, 28,
                  0, 80, 194, 73, 0, 72
                  }
              );
             // Init must run before any sink is added, or the connection point and sink list stay
             // null.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref ASSEMBLY_GUID, out point);
-            this.m_ConnectionPoint = (IConnectionPoint) point;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out point);
+            this.m_ConnectionPoint = point;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -120,7 +120,7 @@ namespace PDF417Lib {
             // A failing HRESULT, such as the source not supporting this interface, surfaces as a
             // COMException, so the field assignments below are skipped.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out point);
-            this.m_ConnectionPoint = (IConnectionPoint) point;
+            this.m_ConnectionPoint = point;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 
