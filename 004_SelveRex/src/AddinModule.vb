@@ -83,8 +83,6 @@ Partial Public Class AddinModule
         ' button is first clicked. This and setDropDownSize assume at least one item survives
         ' RemoveDropDownItems.
         Dim ddown As AddinExpress.MSO.ADXRibbonItem = DropDown1.Items(DropDown1.SelectedItemIndex)
-        Dim IntSize As Integer
-        IntSize = IntPtr.Size()
         DropDown1.SelectedItemId = ddown.Id
     End Sub
 
@@ -191,29 +189,29 @@ Partial Public Class AddinModule
             Me.DropDown1.Items.Remove(DataBarExp4)
         End If
         'Check per item if the font or classid is installed
-        Dim classIdx() As String = Registry.ClassesRoot.GetSubKeyNames
-        If Globals.IsIDAFontInstalled("IDAutomation2D") = "" Or Array.IndexOf(classIdx, "IDAuto.Aztec") <= -1 Then
+        Dim classNames() As String = Registry.ClassesRoot.GetSubKeyNames
+        If Globals.IsIDAFontInstalled("IDAutomation2D") = "" Or Array.IndexOf(classNames, "IDAuto.Aztec") <= -1 Then
             Me.DropDown1.Items.Remove(Aztec)
         End If
         ' Data Matrix stays available if either IDAutomationDMatrix or IDAutomation2D is
         ' installed, as long as its key exists. VB Or and And evaluate both sides, so every font
         ' lookup on the line runs.
-        If (Globals.IsIDAFontInstalled("IDAutomationDMatrix") = "" And Globals.IsIDAFontInstalled("IDAutomation2D") = "") Or Array.IndexOf(classIdx, "IDAuto.Datamatrix") <= -1 Then
+        If (Globals.IsIDAFontInstalled("IDAutomationDMatrix") = "" And Globals.IsIDAFontInstalled("IDAutomation2D") = "") Or Array.IndexOf(classNames, "IDAuto.Datamatrix") <= -1 Then
             Me.DropDown1.Items.Remove(DataMatrix256)
             Me.DropDown1.Items.Remove(DataMatrixASCII)
             Me.DropDown1.Items.Remove(DataMatrixC40)
             Me.DropDown1.Items.Remove(DataMatrixText)
         End If
-        If Globals.IsIDAFontInstalled("IDAutomation Maxicode") = "" Or Array.IndexOf(classIdx, "IDAutomation.Maxicode") <= -1 Then
+        If Globals.IsIDAFontInstalled("IDAutomation Maxicode") = "" Or Array.IndexOf(classNames, "IDAutomation.Maxicode") <= -1 Then
             Me.DropDown1.Items.Remove(MaxicodeM2)
             Me.DropDown1.Items.Remove(MaxicodeM3)
             Me.DropDown1.Items.Remove(MaxicodeM4)
         End If
         ' PDF417 likewise accepts either IDAutomationPDF417n3 or IDAutomation2D.
-        If (Globals.IsIDAFontInstalled("IDAutomationPDF417n3") = "" And Globals.IsIDAFontInstalled("IDAutomation2D") = "") Or Array.IndexOf(classIdx, "IDAuto.PDF417") <= -1 Then
+        If (Globals.IsIDAFontInstalled("IDAutomationPDF417n3") = "" And Globals.IsIDAFontInstalled("IDAutomation2D") = "") Or Array.IndexOf(classNames, "IDAuto.PDF417") <= -1 Then
             Me.DropDown1.Items.Remove(PDF417)
         End If
-        If Globals.IsIDAFontInstalled("IDAutomation2D") = "" Or Array.IndexOf(classIdx, "QRCodeFontEncoder") <= -1 Then
+        If Globals.IsIDAFontInstalled("IDAutomation2D") = "" Or Array.IndexOf(classNames, "QRCodeFontEncoder") <= -1 Then
             Me.DropDown1.Items.Remove(QRCode)
         End If
     End Sub
@@ -480,17 +478,17 @@ Partial Public Class AddinModule
 
     Public Function CheckForIDAFunction(ByVal CellData As String, ByVal FuncName As String) As Boolean
         ' This is the 1-based position of the first "(", or 0 if there is none.
-        Dim firstright As Integer = InStr(CellData, "(")
+        Dim firstleft As Integer = InStr(CellData, "(")
         Dim Func As String
         CheckForIDAFunction = False
 
 
         ' The function name is the text before the first "(". With no "(", Mid with length 0 gives
         ' an empty name, which matches no case below.
-        If firstright > 0 Then
-            Func = Mid(CellData, 1, firstright - 1)
+        If firstleft > 0 Then
+            Func = Mid(CellData, 1, firstleft - 1)
         Else
-            Func = Mid(CellData, 1, firstright)
+            Func = Mid(CellData, 1, firstleft)
         End If
 
         ' An exact match with the requested function returns at once. Otherwise any known barcode

@@ -995,7 +995,7 @@ Imports System.Drawing
     Public Function MidaDex_Uni_ProcessTilde(ByVal StringToProcess As String) As String
 
         Dim TempChecksumPos As Integer
-        Dim TempChecksum, TempChecksumData, FormattedText As String
+        Dim TempChecksum, FormattedText As String
         FormattedText = ""
         StringLength = Len(StringToProcess)
 
@@ -1009,15 +1009,15 @@ Imports System.Drawing
                 TempChecksum = ""
                 TempChecksumPos = 0
                 For J = I To 1 Step -1
-                    If IsNumeric(Mid(TempChecksumData, J, 1)) Then
-                        TempChecksum = TempChecksum + Mid(TempChecksumData, J, 1)
+                    If IsNumeric(Mid(FormattedText, J, 1)) Then
+                        TempChecksum = TempChecksum + Mid(FormattedText, J, 1)
                         TempChecksumPos = TempChecksumPos + 1
                     End If
                     If TempChecksumPos = WeightValue Then Exit For
                 Next
 
                 CheckDigitValue = MODU10(StrReverse(TempChecksum))
-                TempChecksumData = TempChecksumData + ChrW(CheckDigitValue + 48)
+                FormattedText = FormattedText + ChrW(CheckDigitValue + 48)
                 ' Together with Next, this skips the four characters "~mNN".
                 I = I + 3
             ElseIf I < StringLength - 2 And Mid(StringToProcess, I, 1) = "~" And IsNumeric(Mid(StringToProcess, I + 1, 3)) Then
@@ -1025,29 +1025,29 @@ Imports System.Drawing
                 CurrentCharNum = Val(Mid(StringToProcess, I + 1, 3))
                 ' "~NNN" gives the character with decimal code NNN. Example: "~029" yields
                 ' ChrW(29).
-                TempChecksumData = TempChecksumData + ChrW(CurrentCharNum)
+                FormattedText = FormattedText + ChrW(CurrentCharNum)
                 ' Skips the three digits after the tilde.
                 I = I + 3
             ElseIf I < StringLength - 4 And Mid(StringToProcess, I, 1) = "(" And (Mid(StringToProcess, I + 2, 1) = ")" Or Mid(StringToProcess, I + 3, 1) = ")" Or Mid(StringToProcess, I + 4, 1) = ")" Or (Mid(StringToProcess, I + 5, 1) = ")" And I < StringLength - 5) Or (Mid(StringToProcess, I + 6, 1) = ")" And I < StringLength - 6) Or (Mid(StringToProcess, I + 7, 1) = ")" And I < StringLength - 4) Or (Mid(StringToProcess, I + 8, 1) = ")" And I < StringLength - 4)) Then
                 ' The marker records the AI length: 212 for two digits through 217 for seven.
                 ' Example: "(01)" writes ChrW(212) and then "01".
-                If Mid(StringToProcess, I + 3, 1) = ")" Then TempChecksumData = TempChecksumData + ChrW(212)
-                If Mid(StringToProcess, I + 4, 1) = ")" Then TempChecksumData = TempChecksumData + ChrW(213)
-                If Mid(StringToProcess, I + 5, 1) = ")" Then TempChecksumData = TempChecksumData + ChrW(214)
-                If Mid(StringToProcess, I + 6, 1) = ")" Then TempChecksumData = TempChecksumData + ChrW(215)
-                If Mid(StringToProcess, I + 7, 1) = ")" Then TempChecksumData = TempChecksumData + ChrW(216)
-                If Mid(StringToProcess, I + 8, 1) = ")" Then TempChecksumData = TempChecksumData + ChrW(217)
+                If Mid(StringToProcess, I + 3, 1) = ")" Then FormattedText = FormattedText + ChrW(212)
+                If Mid(StringToProcess, I + 4, 1) = ")" Then FormattedText = FormattedText + ChrW(213)
+                If Mid(StringToProcess, I + 5, 1) = ")" Then FormattedText = FormattedText + ChrW(214)
+                If Mid(StringToProcess, I + 6, 1) = ")" Then FormattedText = FormattedText + ChrW(215)
+                If Mid(StringToProcess, I + 7, 1) = ")" Then FormattedText = FormattedText + ChrW(216)
+                If Mid(StringToProcess, I + 8, 1) = ")" Then FormattedText = FormattedText + ChrW(217)
             ElseIf (I < StringLength - 2 And Mid(StringToProcess, I, 1) = ")") Then
             Else
                 ' A ")" is dropped, except within the last three characters, where it falls
                 ' through to here and is copied as text.
-                TempChecksumData = TempChecksumData + Mid(StringToProcess, I, 1)
+                FormattedText = FormattedText + Mid(StringToProcess, I, 1)
             End If
 
 
         Next
 
-        MidaDex_Uni_ProcessTilde = TempChecksumData
+        MidaDex_Uni_ProcessTilde = FormattedText
         StringToProcess = ""
 
     End Function
@@ -1149,19 +1149,19 @@ Imports System.Drawing
         ' Any failure, including a missing native library, jumps to TheError. Resume Next then
         ' continues after the failed call, so the function goes on to return "ERROR".
         On Error GoTo TheError
-        Dim D2E, S2Out As String
+        Dim Buffer, S2Out As String
         ' The native encoder's result is read back from this 90-character buffer, and the
         ' padding that remains is trimmed below.
-        D2E = New String(" ", 90)
+        Buffer = New String(" ", 90)
         Dim iSize As Long
         Dim Failed As Boolean
         ' IntPtr.Size is 8 only in a 64-bit process, which has to load the 64-bit library.
         If IntPtr.Size = 8 Then
-            iSize = MidaDex_Universal_OneCode64(DataToEncode, D2E, iSize)
+            iSize = MidaDex_Universal_OneCode64(DataToEncode, Buffer, iSize)
         Else
-            iSize = MidaDex_Universal_OneCode(DataToEncode, D2E, iSize)
+            iSize = MidaDex_Universal_OneCode(DataToEncode, Buffer, iSize)
         End If
-        S2Out = RTrim(D2E)
+        S2Out = RTrim(Buffer)
         ' Failed is the mark that TheError sets after a call of this function failed.
         If Failed Then
             S2Out = "ERROR"

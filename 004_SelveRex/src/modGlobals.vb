@@ -191,10 +191,10 @@ Public Class modGlobals
                 'No id version
                 getDemoFontName = FontName & " DEMO"
             Else
-                ' FontSz is 12, the length of "IDAutomation", and the second Mid starts at 13, so
-                ' the S goes right after that prefix. For example, "IDAutomationC128" becomes
+                ' 12 is the length of "IDAutomation", and the second Mid starts at 13, so the S
+                ' goes right after that prefix. For example, "IDAutomationC128" becomes
                 ' "IDAutomationSC128". The two numbers must stay in step.
-                getDemoFontName = Mid(FontName, 1, FontSz) & "S" & Mid(FontName, 13)
+                getDemoFontName = Mid(FontName, 1, 12) & "S" & Mid(FontName, 13)
             End If
         End If
     End Function
